@@ -14,6 +14,9 @@ Partial Public Class Form1
     Dim business_phone As String
     Dim business_address As String
     Dim business_tax As String
+    Dim fname As String
+    Dim lname As String
+    Dim id_details(8) As String
 
     Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox4 As System.Windows.Forms.TextBox
