@@ -1,0 +1,70 @@
+' Drives Form1 as the program does: a fresh working folder, the form shown, and its modal windows
+' (message boxes, dialogs, input boxes) answered in order from a timer while an action runs.
+Public Module Ui
+    Public Const Swipe As String = "%B4111111111111111^DOE/JOHN^2812101?;4111111111111111=2812101?"
+    Private answers As Queue(Of Object)
+    Private handled As HashSet(Of Form)
+    Private seen As List(Of String)
+
+    ' A new working folder holding configpro.pos and info.pos (8.25 % tax) unless bare.
+    Public Function Folder(Optional ByVal bare As Boolean = False) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "vt" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Environment.CurrentDirectory = dir
+        If Not bare Then
+            File.WriteAllLines("configpro.pos", {"M100", "user1", "secret"})
+            File.WriteAllLines("info.pos", {"Corner Shop", "1 Main St", "555-0100", "8.25"})
+        End If
+        Return dir
+    End Function
+
+    Public Function Start(ParamArray replies() As Object) As Form1
+        Dim f As Form1 = Nothing
+        Run(Sub()
+                f = New Form1()
+                f.Show()
+            End Sub, replies)
+        Return f
+    End Function
+
+    ' Runs act; each modal window opening meanwhile gets the next reply: a DialogResult, a String
+    ' (typed into an input box, then OK) or an Action(Of Form). Returns the windows' captions.
+    Public Function Run(ByVal act As Action, ParamArray replies() As Object) As List(Of String)
+        seen = New List(Of String)
+        answers = New Queue(Of Object)(replies)
+        handled = New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, AddressOf Tick
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If handled.Contains(f) OrElse Not f.Modal OrElse Not f.Visible Then Continue For
+            handled.Add(f)
+            seen.Add(f.Text)
+            Dim reply As Object = If(answers.Count > 0, answers.Dequeue(), DialogResult.Cancel)
+            If TypeOf reply Is String Then
+                f.Controls.OfType(Of TextBox)().First().Text = reply
+                reply = DialogResult.OK
+            End If
+            If TypeOf reply Is DialogResult Then
+                f.DialogResult = reply
+            Else
+                CType(reply, Action(Of Form))(f)
+            End If
+            Return
+        Next
+    End Sub
+
+    ' The dialog object behind one of Mono's common dialog windows.
+    Public Function Owner(ByVal f As Form) As Object
+        Return f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+End Module
