@@ -4,7 +4,7 @@ Public Module Ui
     Public Const Swipe As String = "%B4111111111111111^DOE/JOHN^2812101?;4111111111111111=2812101?"
     Private answers As Queue(Of Object)
     Private handled As HashSet(Of Form)
-    Private seen As List(Of String)
+    Public Seen As List(Of String)
 
     ' A new working folder holding configpro.pos and info.pos (8.25 % tax) unless bare.
     Public Function Folder(Optional ByVal bare As Boolean = False) As String
@@ -57,11 +57,24 @@ Public Module Ui
             If TypeOf reply Is DialogResult Then
                 f.DialogResult = reply
             Else
-                CType(reply, Action(Of Form))(f)
+                f.BeginInvoke(reply, f)
             End If
             Return
         Next
     End Sub
+
+    ' Moves the focus from box to the next control, as tabbing out of it does.
+    Public Sub Leave(ByVal f As Form1, ByVal box As Control)
+        f.ActiveControl = box
+        f.ActiveControl = f.Button1
+    End Sub
+
+    ' The character a key press leaves for box to take.
+    Public Function Press(ByVal box As TextBox, ByVal key As Char) As Char
+        Dim e As New KeyPressEventArgs(key)
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
+        Return e.KeyChar
+    End Function
 
     ' The dialog object behind one of Mono's common dialog windows.
     Public Function Owner(ByVal f As Form) As Object
