@@ -5,6 +5,7 @@ Public Module Ui
     Private answers As Queue(Of Object)
     Private handled As HashSet(Of Form)
     Public Seen As List(Of String)
+    Public Said As List(Of String)
 
     ' A new working folder holding configpro.pos and info.pos (8.25 % tax) unless bare.
     Public Function Folder(Optional ByVal bare As Boolean = False) As String
@@ -30,7 +31,8 @@ Public Module Ui
     ' Runs act; each modal window opening meanwhile gets the next reply: a DialogResult, a String
     ' (typed into an input box, then OK) or an Action(Of Form). Returns the windows' captions.
     Public Function Run(ByVal act As Action, ParamArray replies() As Object) As List(Of String)
-        seen = New List(Of String)
+        Seen = New List(Of String)
+        Said = New List(Of String)
         answers = New Queue(Of Object)(replies)
         handled = New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim t As New Timer With {.Interval = 50}
@@ -41,14 +43,16 @@ Public Module Ui
         Finally
             t.Dispose()
         End Try
-        Return seen
+        Return Seen
     End Function
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If handled.Contains(f) OrElse Not f.Modal OrElse Not f.Visible Then Continue For
             handled.Add(f)
-            seen.Add(f.Text)
+            Seen.Add(f.Text)
+            Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Said.Add(If(text Is Nothing, "", text.GetValue(f)))
             Dim reply As Object = If(answers.Count > 0, answers.Dequeue(), DialogResult.Cancel)
             If TypeOf reply Is String Then
                 f.Controls.OfType(Of TextBox)().First().Text = reply
@@ -75,6 +79,48 @@ Public Module Ui
         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
         Return e.KeyChar
     End Function
+
+    ' Swipes the card, enters the amount and presses Process, answering the success message.
+    Public Function Charge(ByVal f As Form1, ByVal amount As String) As List(Of String)
+        f.ccdata.Text = Swipe
+        f.TextBox19.Text = amount
+        Return Run(Sub() f.Button1.PerformClick(), DialogResult.OK)
+    End Function
+
+    ' What the gateway's stand-in recorded for a sale.
+    Public Function Details(ByVal id As String) As Specialized.NameValueCollection
+        Dim fields As New Specialized.NameValueCollection From {{"METHOD", "GetTransactionDetails"}, {"TRANSACTIONID", id}, {"USER", "u"}, {"PWD", "p"}, {"SIGNATURE", "s"}}
+        Dim reply As Byte() = New Net.WebClient().UploadValues(Global.System.Configuration.ConfigurationManager.AppSettings("GATEWAY"), fields)
+        Dim sale As New Specialized.NameValueCollection
+        For Each pair As String In Text.Encoding.UTF8.GetString(reply).Split("&"c)
+            sale(pair.Split("="c)(0)) = Net.WebUtility.UrlDecode(pair.Split("="c)(1))
+        Next
+        Return sale
+    End Function
+
+    Public Function Pdfs() As Integer
+        Return Directory.GetFiles(PdfFolder).Length
+    End Function
+
+    ' The text of the next PDF the printer's stand-in writes after count files, or "" if none comes.
+    Public Function NextPdf(ByVal count As Integer) As String
+        For i As Integer = 1 To 100
+            Dim files = New DirectoryInfo(PdfFolder).GetFiles().OrderBy(Function(x) x.LastWriteTimeUtc).ToList()
+            If files.Count > count Then
+                Threading.Thread.Sleep(500)
+                Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & files.Last().FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Return p.StandardOutput.ReadToEnd()
+            End If
+            Threading.Thread.Sleep(100)
+        Next
+        Return ""
+    End Function
+
+    Private ReadOnly Property PdfFolder As String
+        Get
+            Return Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")).FullName
+        End Get
+    End Property
 
     ' The dialog object behind one of Mono's common dialog windows.
     Public Function Owner(ByVal f As Form) As Object
