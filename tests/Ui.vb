@@ -122,8 +122,12 @@ Public Module Ui
         End Get
     End Property
 
-    ' The dialog object behind one of Mono's common dialog windows.
-    Public Function Owner(ByVal f As Form) As Object
-        Return f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    ' A private field of Mono's, e.g. the dialog object ("owner") behind a common dialog window.
+    Public Function Field(ByVal o As Object, ByVal name As String) As Object
+        Dim t As Type = o.GetType()
+        Do While t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) Is Nothing
+            t = t.BaseType
+        Loop
+        Return t.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o)
     End Function
 End Module
