@@ -1,5 +1,7 @@
 ' Drives Form1 as the program does: a fresh working folder, the form shown, and its modal windows
 ' (message boxes, dialogs, input boxes) answered in order from a timer while an action runs.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Module Ui
     Public Const Swipe As String = "%B4111111111111111^DOE/JOHN^2812101?;4111111111111111=2812101?"
     Private answers As Queue(Of Object)
