@@ -8,11 +8,24 @@ Public Class SetupTests
                         box(field).Text = text
                         Return Run(Sub() CType(box(button), Button).PerformClick(), DialogResult.OK)(0)
                     End Function
-        AppDomain.CurrentDomain.SetData("seen", {box("TextBox1").Text, box("TextBox2").Text,
+        Dim pick As Action(Of Form) = Sub(d)
+                                          Field(Field(d, "owner"), "printer_combo").SelectedItem = "PDF"
+                                          Field(Field(d, "owner"), "accept_button").PerformClick()
+                                      End Sub
+        Dim shown As String() = {box("TextBox1").Text, box("TextBox2").Text}
+        Run(Sub() CType(box("Button3"), Button).PerformClick(), pick)
+        AppDomain.CurrentDomain.SetData("seen", {shown(0), shown(1), box("kprinter").Text,
             setTo("MX", "TextBox1", "Button4"), setTo("CAN", "TextBox1", "Button4"),
             setTo("EUR", "TextBox2", "Button5"), setTo("CAD", "TextBox2", "Button5"),
-            setTo("", "kprinter", "Button2"), setTo("PDF", "kprinter", "Button2"),
+            setTo(box("kprinter").Text, "kprinter", "Button2"), setTo("", "kprinter", "Button2"),
             Run(Sub() f.Close(), DialogResult.OK)(0)})
+    End Sub
+
+    Public Shared Sub Show_settings()
+        Dim f As New printers()
+        f.Show()
+        AppDomain.CurrentDomain.SetData("seen", {f.Controls("kprinter").Text, f.Controls("TextBox1").Text, f.Controls("TextBox2").Text})
+        f.Dispose()
     End Sub
 
     <Fact>
@@ -21,9 +34,11 @@ Public Class SetupTests
         File.WriteAllText(config, "<configuration><appSettings><add key=""RECEIPT"" value="""" /><add key=""MYCOUNTRY"" value=""US"" /><add key=""MYCURRENCY"" value=""USD"" /></appSettings></configuration>")
         Dim domain As AppDomain = AppDomain.CreateDomain("setup", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = config})
         domain.DoCallBack(AddressOf Save_settings)
-        Assert.Equal({"US", "USD", "Invalid Country code", "Setup", "Invalid Currency code", "Setup", "Invalid Data", "Setup", "Restart"}, domain.GetData("seen"))
+        Assert.Equal({"US", "USD", "PDF", "Invalid Country code", "Setup", "Invalid Currency code", "Setup", "Setup", "Invalid Data", "Restart"}, domain.GetData("seen"))
         AppDomain.Unload(domain)
-        Dim saved = XDocument.Load(config).Descendants("add").ToDictionary(Function(a) a.@key, Function(a) a.@value)
-        Assert.Equal({"PDF", "CAN", "CAD"}, {saved("RECEIPT"), saved("MYCOUNTRY"), saved("MYCURRENCY")})
+        domain = AppDomain.CreateDomain("again", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = config})
+        domain.DoCallBack(AddressOf Show_settings)
+        Assert.Equal({"PDF", "CAN", "CAD"}, domain.GetData("seen"))
+        AppDomain.Unload(domain)
     End Sub
 End Class

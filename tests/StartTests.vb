@@ -34,6 +34,11 @@ Public Class StartTests
     Public Sub Card_swipe_fills_the_card_and_discards_other_text()
         Folder()
         Dim f As Form1 = Start()
+        Assert.True(f.PictureBox1.Visible And Not f.PictureBox3.Visible)
+        f.ActiveControl = f.TextBox19
+        Assert.True(f.PictureBox3.Visible And Not f.PictureBox1.Visible)
+        f.ActiveControl = f.ccdata
+        Assert.True(f.PictureBox1.Visible And Not f.PictureBox3.Visible)
         f.ccdata.Text = Swipe
         Assert.Equal({"4111111111111111", "JOHNDOE", "12", "2028", "Visa", ""}, {f.TextBox1.Text, f.TextBox6.Text, f.TextBox3.Text, f.TextBox4.Text, f.ComboBox1.Text, f.ccdata.Text})
         f.ccdata.Text = ";5555?x?"
@@ -95,6 +100,7 @@ Public Class StartTests
         Folder()
         Dim f As Form1 = Start()
         Assert.Equal({"Mars Pro"}, Run(Sub() f.AboutMarsProProcessorToolStripMenuItem.PerformClick(), DialogResult.OK))
+        Assert.Contains("Version ", Said(0))
         Run(Sub()
                 f.AboutNorbetorLLCToolStripMenuItem.PerformClick()
                 f.CalculatorToolStripMenuItem.PerformClick()
