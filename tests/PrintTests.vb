@@ -44,7 +44,7 @@ Public Class PrintTests
         Assert.DoesNotContain("<B>", text)
         Assert.DoesNotContain("</B>", text)
         Assert.True(text.Split(ChrW(12)).Length > 2)
-        Dim fonts = Process.Start(New ProcessStartInfo("pdffonts", """" & New DirectoryInfo(Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")).GetFiles().OrderBy(Function(x) x.LastWriteTimeUtc).Last().FullName & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim fonts = Process.Start(New ProcessStartInfo("pdffonts", """" & New DirectoryInfo(PdfFolder).GetFiles().OrderBy(Function(x) x.LastWriteTimeUtc).Last().FullName & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Assert.Equal(2, Global.System.Text.RegularExpressions.Regex.Matches(fonts.StandardOutput.ReadToEnd(), "\+f-").Count)
     End Sub
 End Class

@@ -118,9 +118,9 @@ Public Module Ui
         Return ""
     End Function
 
-    Private ReadOnly Property PdfFolder As String
+    Public ReadOnly Property PdfFolder As String
         Get
-            Return Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")).FullName
+            Return Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")).FullName
         End Get
     End Property
 
