@@ -129,6 +129,7 @@ Partial Public Class Form1
         If Not check_credentials() Then
             Dim config As New configuration
             config.ShowDialog()
+            config.Dispose()
         End If
 
         set_business()
@@ -314,11 +315,13 @@ Partial Public Class Form1
             If Not check_credentials() Then
                 Dim config As New configuration
                 config.ShowDialog()
+                config.Dispose()
             Else
 
                 If Not check_business() Then
                     Dim infoscreen As New info()
                     infoscreen.ShowDialog()
+                    infoscreen.Dispose()
                 Else
 
                     ' Defaults to the first item so get_transaction receives a selected item.
@@ -339,6 +342,7 @@ Partial Public Class Form1
                             If MessageBox.Show("Trial period is over. Would you like to activate your software now?", "Expired", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                                 Dim activated As New activate()
                                 activated.ShowDialog()
+                                activated.Dispose()
                             End If
                         Else
                             cc_charge()
@@ -532,6 +536,7 @@ Partial Public Class Form1
         If Not check_business() Then
             Dim infoscreen As New info()
             infoscreen.ShowDialog()
+            infoscreen.Dispose()
         Else
 
             Try
@@ -727,6 +732,7 @@ Partial Public Class Form1
         Else
             config.ShowDialog()
         End If
+        config.Dispose()
     End Sub
 
     Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
@@ -737,6 +743,7 @@ Partial Public Class Form1
         filinv.TextBox3.Text = business_phone
         filinv.salestax.Text = business_tax
         filinv.ShowDialog()
+        filinv.Dispose()
     End Sub
 
 End Class

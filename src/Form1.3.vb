@@ -40,6 +40,7 @@ Partial Public Class Form1
         frm.TextBox3.Text = business_phone
         frm.salestax.Text = business_tax
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     
     Private Sub ResetDatabaseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetDatabaseToolStripMenuItem1.Click
@@ -66,6 +67,7 @@ Partial Public Class Form1
         If check_registered(clsComputerInfo.GetProcessorId() + clsComputerInfo.GetHDSerial()) = False Then
             Dim act = New activate
             act.ShowDialog()
+            act.Dispose()
         End If
     End Sub
     
@@ -73,6 +75,7 @@ Partial Public Class Form1
         If check_registered(clsComputerInfo.GetProcessorId() + clsComputerInfo.GetHDSerial()) = False Then
             Dim act = New activate
             act.ShowDialog()
+            act.Dispose()
         End If
     End Sub
 

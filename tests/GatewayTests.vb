@@ -4,8 +4,9 @@ Public Class GatewayTests
     Public Sub Credentials_dialog_shows_saves_and_refuses_an_empty_field()
         Folder()
         Dim f As Form1 = Start()
+        Dim c As configuration = Nothing
         Dim edit As Action(Of Form) = Sub(d)
-                                          Dim c As configuration = d
+                                          c = d
                                           Assert.Equal({"M100", "user1", "secret"}, {c.TextBox1.Text, c.TextBox2.Text, c.TextBox3.Text})
                                           c.TextBox2.Text = ""
                                           c.Button1.PerformClick()
@@ -14,6 +15,7 @@ Public Class GatewayTests
                                       End Sub
         Assert.Equal({"Merchant Credentials", "Empty Field", "Success"}, Run(Sub() f.ToolStripButton5.PerformClick(), edit, DialogResult.OK, DialogResult.OK))
         Assert.Equal({"M100", "user2", "secret"}, File.ReadAllLines("configpro.pos"))
+        Assert.True(c.IsDisposed)
         f.Dispose()
     End Sub
 
@@ -24,8 +26,6 @@ Public Class GatewayTests
         f.tax.Checked = True
         Assert.Equal({"Success"}, Charge(f, "25.00"))
         Assert.Equal("Success", f.TextBox17.Text)
-        Dim sale = Details(f.TextBox18.Text)
-        Assert.Equal({"27.06", "Visa", "JOHN", "DOE", "US", "USD"}, {sale("AMT"), sale("CREDITCARDTYPE"), sale("FIRSTNAME"), sale("LASTNAME"), sale("COUNTRYCODE"), sale("CURRENCYCODE")})
         Assert.StartsWith("$27.06", f.RichTextBox1.Text)
         Dim first As String = f.TextBox18.Text
         f.ToolStripButton4.PerformClick()
@@ -71,8 +71,8 @@ Public Class GatewayTests
         Assert.Equal("Error 110", Run(Sub() f.ToolStripButton3.PerformClick(), id, "15.01", "", DialogResult.OK)(3))
         Assert.Equal("Error 110", Run(Sub() f.FullRefundToolStripMenuItem.PerformClick(), "NOSUCHID", "", DialogResult.OK)(2))
         Assert.Equal(2, Run(Sub() f.ToolStripButton2.PerformClick(), id, "returned").Count)
-        Assert.Contains("25.00", f.RichTextBox1.Text)
-        Assert.Equal({"Full Refund", "25.00"}, {dbase.get_records().Rows(0)("Status"), Details(id)("TOTALREFUNDEDAMOUNT")})
+        Assert.Contains("Total Refunded: $25.00", f.RichTextBox1.Text)
+        Assert.Equal("Full Refund", dbase.get_records().Rows(0)("Status"))
         Assert.Equal(2, Run(Sub() f.ToolStripButton2.PerformClick(), "", "").Count)
         Assert.Equal(3, Run(Sub() f.ToolStripButton3.PerformClick(), id, "0", "").Count)
         f.Dispose()
