@@ -2,8 +2,8 @@
 """Stand-in for the payment service's NVP API, which can't be reached from here.
 
 Takes URL-encoded name=value pairs by HTTP POST and answers the same way. Sales and refunds are
-kept in memory (lost on exit). Methods: DoDirectPayment (Sale), RefundTransaction,
-GetTransactionDetails. Start: python3 stubs/gateway.py [port]   (127.0.0.1, port 8765 by default)
+kept in memory (lost on exit). Methods: DoDirectPayment (Sale), RefundTransaction.
+Start: python3 stubs/gateway.py [port]   (127.0.0.1, port 8765 by default)
 """
 import random
 import string
@@ -16,8 +16,6 @@ from urllib.parse import parse_qsl, urlencode
 
 sales = {}
 lock = threading.Lock()
-DETAILS = ("AMT", "CREDITCARDTYPE", "ACCT", "EXPDATE", "FIRSTNAME", "LASTNAME", "STREET", "CITY",
-           "STATE", "ZIP", "COUNTRYCODE", "CURRENCYCODE", "IPADDRESS", "EMAIL", "PHONENUM")
 
 
 def now():
@@ -71,14 +69,11 @@ def sale(p):
     if not p.get("FIRSTNAME") or not p.get("LASTNAME"):
         return fail("52004", "Missing name", "FIRSTNAME and LASTNAME are required.")
     tid = new_id()
-    rec = {k: p[k] for k in DETAILS if k in p}
-    rec.update(AMT=amt, ACCT=p["ACCT"][-4:], REFUNDED=Decimal("0.00"), ORDERTIME=now(), NOTE="")
-    sales[tid] = rec
+    sales[tid] = {"AMT": amt, "REFUNDED": Decimal("0.00")}
     # AVS: Y = street and ZIP sent, Z = ZIP only, A = street only, N = neither.
     street, zip_ = bool(p.get("STREET")), bool(p.get("ZIP"))
     avs = "Y" if street and zip_ else "Z" if zip_ else "A" if street else "N"
-    return {"ACK": "Success", "TRANSACTIONID": tid, "AMT": str(amt), "AVSCODE": avs,
-            "CVV2MATCH": "M" if p.get("CVV2") else "N", "TIMESTAMP": rec["ORDERTIME"]}
+    return {"ACK": "Success", "TRANSACTIONID": tid, "AMT": str(amt), "AVSCODE": avs}
 
 
 def refund(p):
@@ -98,22 +93,11 @@ def refund(p):
     else:
         return fail("53004", "Invalid refund type", "REFUNDTYPE must be Full or Partial.")
     rec["REFUNDED"] += amt
-    if p.get("NOTE"):
-        rec["NOTE"] = p["NOTE"]
     return {"ACK": "Success", "REFUNDTRANSACTIONID": new_id(), "GROSSREFUNDAMT": str(amt),
             "TOTALREFUNDEDAMOUNT": str(rec["REFUNDED"])}
 
 
-def details(p):
-    rec = sales.get(p.get("TRANSACTIONID", ""))
-    if rec is None:
-        return fail("53001", "Unknown transaction", "No sale with this transaction ID.")
-    out = {k: str(v) for k, v in rec.items() if k != "REFUNDED"}
-    out.update(ACK="Success", TRANSACTIONID=p["TRANSACTIONID"], TOTALREFUNDEDAMOUNT=str(rec["REFUNDED"]))
-    return out
-
-
-METHODS = {"DoDirectPayment": sale, "RefundTransaction": refund, "GetTransactionDetails": details}
+METHODS = {"DoDirectPayment": sale, "RefundTransaction": refund}
 
 
 def handle(p):
@@ -132,9 +116,6 @@ class Handler(BaseHTTPRequestHandler):
         p = dict(parse_qsl(body, keep_blank_values=True))
         reply = handle(p)
         reply.setdefault("TIMESTAMP", now())
-        reply["CORRELATIONID"] = new_id(13).lower()
-        if "VERSION" in p:
-            reply["VERSION"] = p["VERSION"]
         data = urlencode(reply).encode("utf-8")
         self.send_response(200)
         self.send_header("Content-Type", "text/plain; charset=utf-8")

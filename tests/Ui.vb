@@ -89,17 +89,6 @@ Public Module Ui
         Return Run(Sub() f.Button1.PerformClick(), DialogResult.OK)
     End Function
 
-    ' What the gateway's stand-in recorded for a sale.
-    Public Function Details(ByVal id As String) As Specialized.NameValueCollection
-        Dim fields As New Specialized.NameValueCollection From {{"METHOD", "GetTransactionDetails"}, {"TRANSACTIONID", id}, {"USER", "u"}, {"PWD", "p"}, {"SIGNATURE", "s"}}
-        Dim reply As Byte() = New Net.WebClient().UploadValues(Global.System.Configuration.ConfigurationManager.AppSettings("GATEWAY"), fields)
-        Dim sale As New Specialized.NameValueCollection
-        For Each pair As String In Text.Encoding.UTF8.GetString(reply).Split("&"c)
-            sale(pair.Split("="c)(0)) = Net.WebUtility.UrlDecode(pair.Split("="c)(1))
-        Next
-        Return sale
-    End Function
-
     Public Function Pdfs() As Integer
         Return Directory.GetFiles(PdfFolder).Length
     End Function
