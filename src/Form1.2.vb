@@ -8,9 +8,9 @@ Partial Public Class Form1
     ''' Parses swipe text that starts with "%B" into card number, name and expiry, fills the form
     ''' and picks the card type. Mid is 1-based while IndexOf is 0-based, so "IndexOf(x) + 2" is the
     ''' position just after x, and a length of IndexOf(x) from position 1 takes exactly the
-    ''' characters before x. A missing "^" or "/" makes IndexOf return -1, and Mid throws on the
-    ''' negative length; nothing here catches it. The return value is False on every path, and the
-    ''' caller ignores it.
+    ''' characters before x. A missing "^" makes IndexOf return -1, and Mid throws on the negative
+    ''' length; nothing here catches it. A name with no "/" is taken whole as the first name. The
+    ''' return value is False on every path, and the caller ignores it.
     ''' </summary>
     Private Function cc_analyzer() As Boolean
         Dim cc2 As String
@@ -45,10 +45,10 @@ Partial Public Class Form1
             cc_only = Mid(str1, 1, str1.IndexOf("^"))
             ' For "DOE/JOHN", fname is "JOHN" and lname is "DOE".
             fname = Mid(cc_only, cc_only.IndexOf("/") + 2)
-            lname = Mid(cc_only, 1, cc_only.IndexOf("/"))
-            ' Joins first name then last name with no space, so "DOE/JOHN" shows as "JOHNDOE".
+            lname = Mid(cc_only, 1, Math.Max(cc_only.IndexOf("/"), 0))
+            ' Joins first name then last name with a space, so "DOE/JOHN" shows as "JOHN DOE".
             ' cc_charge uses the fname and lname set here rather than splitting this text.
-            cc_only = Mid(cc_only, cc_only.IndexOf("/") + 2, cc_only.Length) & Mid(cc_only, 1, cc_only.IndexOf("/"))
+            cc_only = Trim(fname & " " & lname)
             TextBox6.Text = cc_only
 
             'get year and month from track2 and concatinate them into variable(MM/YYYY)
@@ -372,9 +372,9 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        ' Both boxes must hold plain numbers. CDec throws on empty text, or on text such as
-        ' "12abc" that Val above reads as 12.
-        Dim totalamt As Decimal = CDec(TextBox19.Text) + CDec(TextBox2.Text)
+        ' Val reads the leading number of each box, as the check above and the receipt do, so
+        ' "12.5.0" reads as 12.5 and empty text as 0.
+        Dim totalamt As Decimal = Val(TextBox19.Text) + Val(TextBox2.Text)
 
         If Not validate_fields() Then
             MessageBox.Show("Please fill out all required fields and try again.", "Error 108", MessageBoxButtons.OK, MessageBoxIcon.Error)

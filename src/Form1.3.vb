@@ -114,9 +114,9 @@ Partial Public Class Form1
     End Sub
     
     Private Sub TextBox3_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
-        ' Once two characters are in, values above 12 are rejected and focus stays here, so "13"
-        ' warns. Any other two characters move on to the year box.
-        If TextBox3.Text.Length >= 2 And Val(TextBox3.Text) > 12 Then
+        ' Once two characters are in, values above 12 or below 1 are rejected and focus stays
+        ' here, so "13" and "00" warn. Any other two characters move on to the year box.
+        If TextBox3.Text.Length >= 2 And (Val(TextBox3.Text) > 12 Or Val(TextBox3.Text) < 1) Then
             MessageBox.Show("Please enter a valid month", _
                             "Invalid Month", _
                             MessageBoxButtons.OK, _
@@ -212,10 +212,10 @@ Partial Public Class Form1
             .Description = "Select a folder for back file"
             If (.ShowDialog() = DialogResult.OK) Then
                 Try
-                    ' mptrx.mdb is resolved against the current directory. Month and day are not
-                    ' zero-padded, so month 3, day 5 puts 35 before the four-digit year. True
-                    ' overwrites an existing backup with the same name.
-                    File.Copy("mptrx.mdb", .SelectedPath & Trim("\mars_pro_backup" & Today.Month & Today.Day & Today.Year) & ".mdb", True)
+                    ' mptrx.mdb is resolved against the current directory. Month and day are
+                    ' zero-padded, so March 5 puts 0305 before the four-digit year. True overwrites
+                    ' an existing backup of the same day.
+                    File.Copy("mptrx.mdb", .SelectedPath & Trim("\mars_pro_backup" & Format(Today.Month, "00") & Format(Today.Day, "00") & Today.Year) & ".mdb", True)
                 Catch ex As Exception
                     MessageBox.Show("An error occured while a back up file was being saved. Please try again later.", _
                                     "Backup Error", _

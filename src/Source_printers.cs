@@ -367,13 +367,13 @@ namespace paypalcc
         doc.Load(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile);
 
         XmlElement elem;
-        foreach (XmlElement elem_loopVariable in doc.DocumentElement)
+        foreach (XmlElement elem_loopVariable in doc.DocumentElement.SelectNodes("*"))
         {
             elem = elem_loopVariable;
             if (elem.Name == "appSettings")
             {
                 XmlNode node;
-                foreach (XmlNode node_loopVariable in elem.ChildNodes)
+                foreach (XmlNode node_loopVariable in elem.SelectNodes("*"))
                 {
                     node = node_loopVariable;
                     if (node.Attributes[0].Value == KeyName)

@@ -30,8 +30,9 @@ Public Class GatewayTests
         Dim first As String = f.TextBox18.Text
         f.ToolStripButton4.PerformClick()
         f.ccdata.Text = Swipe
-        f.TextBox19.Text = "3"
+        f.TextBox19.Text = "3.00."
         Assert.Equal({"Success"}, Run(Sub() f.ToolStripButton1.PerformClick(), DialogResult.OK))
+        Assert.StartsWith("$3.25", f.RichTextBox1.Text)
         Assert.NotEqual(first, f.TextBox18.Text)
         Assert.Equal(2, dbase.records)
         f.Dispose()

@@ -28,7 +28,7 @@ Public Class IdTests
         Dim f As Form1 = Start()
         f.ccdata.Text = Swipe
         Dim shown = SwipeId(f, "%CAANYTOWN^DOE$JOHN^123 MAIN ST?;636014=D1234567=281219800115?", DialogResult.Yes)
-        Assert.Equal({"JOHNDOE", "DOEJOHN", "D1234567", "12/15/2028", "01/15/1980", "CA"}, shown)
+        Assert.Equal({"JOHN DOE", "DOEJOHN", "D1234567", "12/15/2028", "01/15/1980", "CA"}, shown)
         Assert.Equal({"123 MAIN ST", "ANYTOWN", "CA"}, {f.TextBox9.Text, f.TextBox10.Text, f.TextBox11.Text})
         f.TextBox9.Text = "" : f.TextBox10.Text = "" : f.TextBox11.Text = ""
         SwipeId(f, "%CAANYTOWN^DOE$JOHN^123 MAIN ST?;636014=D1234567=281219800115?", DialogResult.No)

@@ -9,7 +9,7 @@ Public Class PrintTests
         Dim pdf As Integer = Pdfs()
         Charge(f, "25.00")
         Dim receipt As String = NextPdf(pdf)
-        For Each line In {"Corner Shop", "1 Main St", "Phone: 555-0100", CStr(Today.Year), "Sub Total: $25", "Sales Tax: $ 2.06", "Total: $ 27.06", "Card: Visa(1111)", "Name On Card: JOHNDOE", "gift wrap", "Transaction ID:" & f.TextBox18.Text, "** Thank You **"}
+        For Each line In {"Corner Shop", "1 Main St", "Phone: 555-0100", CStr(Today.Year), "Sub Total: $25", "Sales Tax: $ 2.06", "Total: $ 27.06", "Card: Visa(1111)", "Name On Card: JOHN DOE", "gift wrap", "Transaction ID:" & f.TextBox18.Text, "** Thank You **"}
             Assert.Contains(line, receipt)
         Next
         f.Dispose()

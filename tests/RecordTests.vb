@@ -31,7 +31,7 @@ Public Class RecordTests
         Assert.Equal({"30", "12.5"}, Column(grid, "Amount"))
         Assert.Equal({"Success", "Full Refund"}, Column(grid, "Status"))
         Assert.Equal({second, first}, Column(grid, "Transaction ID"))
-        Assert.Equal({"JOHNDOE", "JOHNDOE"}, Column(grid, "Name On Card"))
+        Assert.Equal({"JOHN DOE", "JOHN DOE"}, Column(grid, "Name On Card"))
         f.Dispose()
     End Sub
 
@@ -60,7 +60,7 @@ Public Class RecordTests
                                           d.DialogResult = DialogResult.OK
                                       End Sub
         Assert.Equal("Success", Run(Sub() f.BackupDataFileToolStripMenuItem.PerformClick(), pick, DialogResult.OK)(1))
-        Dim backup As String = Path.Combine(target, "mars_pro_backup" & Today.Month & Today.Day & Today.Year & ".mdb")
+        Dim backup As String = Path.Combine(target, "mars_pro_backup" & Today.ToString("MMddyyyy") & ".mdb")
         Assert.True(File.Exists(backup))
         dbase.reset_transactions()
         Store("LOST", 1)

@@ -40,7 +40,9 @@ Public Class StartTests
         f.ActiveControl = f.ccdata
         Assert.True(f.PictureBox1.Visible And Not f.PictureBox3.Visible)
         f.ccdata.Text = Swipe
-        Assert.Equal({"4111111111111111", "JOHNDOE", "12", "2028", "Visa", ""}, {f.TextBox1.Text, f.TextBox6.Text, f.TextBox3.Text, f.TextBox4.Text, f.ComboBox1.Text, f.ccdata.Text})
+        Assert.Equal({"4111111111111111", "JOHN DOE", "12", "2028", "Visa", ""}, {f.TextBox1.Text, f.TextBox6.Text, f.TextBox3.Text, f.TextBox4.Text, f.ComboBox1.Text, f.ccdata.Text})
+        f.ccdata.Text = "%B4111111111111111^ACME CORP^2812101?;4111111111111111=2812101?"
+        Assert.Equal("ACME CORP", f.TextBox6.Text)
         f.ccdata.Text = ";5555?x?"
         Assert.Equal("", f.ccdata.Text)
         Assert.Equal("4111111111111111", f.TextBox1.Text)
