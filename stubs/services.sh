@@ -5,7 +5,7 @@
 cd "$(dirname "$0")"
 (Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &)
 pgrep -x cupsd >/dev/null || cupsd
-for i in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
+for i in $(seq 40); do LC_ALL=C lpstat -r 2>/dev/null | grep -q "scheduler is running" && break; sleep 0.5; done
 lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E
 lpadmin -d PDF
 (python3 gateway.py >/dev/null 2>&1 &)
