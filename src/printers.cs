@@ -366,16 +366,12 @@ namespace paypalcc
 
         doc.Load(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile);
 
-        XmlElement elem;
-        foreach (XmlElement elem_loopVariable in doc.DocumentElement.SelectNodes("*"))
+        foreach (XmlElement elem in doc.DocumentElement.SelectNodes("*"))
         {
-            elem = elem_loopVariable;
             if (elem.Name == "appSettings")
             {
-                XmlNode node;
-                foreach (XmlNode node_loopVariable in elem.SelectNodes("*"))
+                foreach (XmlNode node in elem.SelectNodes("*"))
                 {
-                    node = node_loopVariable;
                     if (node.Attributes[0].Value == KeyName)
                     {
                         node.Attributes[1].Value = KeyValue;
