@@ -237,7 +237,7 @@ Partial Public Class Form1
         v.InitialDirectory = System.Environment.CurrentDirectory
         v.Title = "Restore Backup File"
         v.Filter = "Data files (*.mdb)|*.mdb"
-        v.FilterIndex = 1S
+        v.FilterIndex = 1
         ' Puts the current directory back after the dialog, so the relative mptrx.mdb path below
         ' still points at the working folder.
         v.RestoreDirectory = True
@@ -298,7 +298,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim address_val As Integer = 0
         ' If TextBox1, TextBox3, TextBox4 or TextBox6 is empty, the user is sent back to swipe the
         ' card.
         If TextBox1.Text.Length > 0 AndAlso TextBox3.Text.Length > 0 AndAlso TextBox4.Text.Length <> 0 AndAlso TextBox6.Text.Length > 0 Then

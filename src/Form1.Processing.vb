@@ -13,53 +13,49 @@ Partial Public Class Form1
     ''' return value is False on every path, and the caller ignores it.
     ''' </summary>
     Private Function cc_analyzer() As Boolean
-        Dim cc2 As String
+        Dim cc_number As String
         Dim result As Boolean
-        Dim year, month, datetest As String
-        Dim str2 As String = Nothing
-        cc2 = Nothing
-        Dim cc_only As String = Nothing
+        Dim year, month As String
+        Dim swipe As String = Nothing
+        cc_number = Nothing
+        Dim card_name As String = Nothing
         year = Nothing
         month = Nothing
-        datetest = Nothing
-        Dim str1 As String = Nothing
-        Dim str3 As String = Nothing
+        Dim track As String = Nothing
         If ccdata.Text.Length > 0 Then
-            'get the whole string into the variable string2
-            str2 = ccdata.Text
-            'get track2 from the string2
-            str1 = Mid(str2, 3, str2.IndexOf("?"))
-            str3 = Mid(str2, str2.IndexOf("?") + 2, str2.LastIndexOf("?"))
+            'get the whole string into the variable swipe
+            swipe = ccdata.Text
+            'get track2 from the swipe
+            track = Mid(swipe, 3, swipe.IndexOf("?"))
             ' Clearing ccdata fires TextChanged again with empty text. That text holds no "?", so
             ' it is not parsed again, and the field is ready for the next swipe.
             ccdata.ResetText()
 
             'retrieve credit card number from track2
-            cc2 = Mid(str1, 1, str1.IndexOf("^"))
-            TextBox1.Text = cc2.Replace("%B", "")
+            cc_number = Mid(track, 1, track.IndexOf("^"))
+            TextBox1.Text = cc_number.Replace("%B", "")
 
             'get the rest of the information except cc from track 2
-            str1 = Mid(str1, str1.IndexOf("^") + 2, str1.Length)
+            track = Mid(track, track.IndexOf("^") + 2, track.Length)
 
             'get name from track2
-            cc_only = Mid(str1, 1, str1.IndexOf("^"))
+            card_name = Mid(track, 1, track.IndexOf("^"))
             ' For "DOE/JOHN", fname is "JOHN" and lname is "DOE".
-            fname = Mid(cc_only, cc_only.IndexOf("/") + 2)
-            lname = Mid(cc_only, 1, Math.Max(cc_only.IndexOf("/"), 0))
+            fname = Mid(card_name, card_name.IndexOf("/") + 2)
+            lname = Mid(card_name, 1, Math.Max(card_name.IndexOf("/"), 0))
             ' Joins first name then last name with a space, so "DOE/JOHN" shows as "JOHN DOE".
             ' cc_charge uses the fname and lname set here rather than splitting this text.
-            cc_only = Trim(fname & " " & lname)
-            TextBox6.Text = cc_only
+            card_name = Trim(fname & " " & lname)
+            TextBox6.Text = card_name
 
             'get year and month from track2 and concatinate them into variable(MM/YYYY)
-            str1 = Mid(str1, str1.IndexOf("^") + 2, 4)
+            track = Mid(track, track.IndexOf("^") + 2, 4)
 
             ' The four characters after the second "^" are read as a two-digit year followed by a
             ' two-digit month.
-            month = Mid(str1, 3, 2)
+            month = Mid(track, 3, 2)
             ' The "20" prefix means only years 2000 to 2099 can result.
-            year = "20" & Mid(str1, 1, 2)
-            datetest = month & year
+            year = "20" & Mid(track, 1, 2)
             TextBox3.Text = month
             TextBox4.Text = year
 
@@ -67,24 +63,24 @@ Partial Public Class Form1
             ' its items. A number that matches no prefix keeps the previous selection, and index 2
             ' is never chosen here. The prefixes do not overlap, so the order of the checks does
             ' not matter.
-            If Mid(cc2, 1, 1) = "4" Then
+            If Mid(cc_number, 1, 1) = "4" Then
                 ComboBox1.SelectedIndex = 4
             End If
 
-            If Mid(cc2, 1, 2) = "51" Or _
-               Mid(cc2, 1, 2) = "52" Or _
-               Mid(cc2, 1, 2) = "53" Or _
-               Mid(cc2, 1, 2) = "54" Or _
-               Mid(cc2, 1, 2) = "55" Then
+            If Mid(cc_number, 1, 2) = "51" Or _
+               Mid(cc_number, 1, 2) = "52" Or _
+               Mid(cc_number, 1, 2) = "53" Or _
+               Mid(cc_number, 1, 2) = "54" Or _
+               Mid(cc_number, 1, 2) = "55" Then
                 ComboBox1.SelectedIndex = 3
             End If
 
-            If Mid(cc2, 1, 2) = "34" Or _
-               Mid(cc2, 1, 2) = "37" Then
+            If Mid(cc_number, 1, 2) = "34" Or _
+               Mid(cc_number, 1, 2) = "37" Then
                 ComboBox1.SelectedIndex = 0
             End If
 
-            If Mid(cc2, 1, 4) = "6011" Then
+            If Mid(cc_number, 1, 4) = "6011" Then
                 ComboBox1.SelectedIndex = 1
             End If
         Else
@@ -693,8 +689,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub CustomersAndTransactionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomersAndTransactionsToolStripMenuItem.Click
-        Dim filinv As New reports()
-        filinv.ShowDialog()
+        Dim reportscreen As New reports()
+        reportscreen.ShowDialog()
     End Sub
 
     Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
@@ -736,14 +732,14 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
-        Dim filinv As New info()
+        Dim infoscreen As New info()
         ' Shows the values cached by the last set_business call, not a fresh read of info.pos.
-        filinv.TextBox1.Text = business_name
-        filinv.TextBox2.Text = business_address
-        filinv.TextBox3.Text = business_phone
-        filinv.salestax.Text = business_tax
-        filinv.ShowDialog()
-        filinv.Dispose()
+        infoscreen.TextBox1.Text = business_name
+        infoscreen.TextBox2.Text = business_address
+        infoscreen.TextBox3.Text = business_phone
+        infoscreen.salestax.Text = business_tax
+        infoscreen.ShowDialog()
+        infoscreen.Dispose()
     End Sub
 
 End Class

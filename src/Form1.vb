@@ -94,11 +94,8 @@ Partial Public Class Form1
         Dim start_loc As Integer
         Dim first_section As String = Nothing
         Dim second_section As String = Nothing
-        Dim temp2 As String = Nothing
-        Dim temp4 As String = Nothing
+        Dim dates As String = Nothing
 
-        temp2 = Nothing
-        temp4 = Nothing
         field_counter = 0
         start_loc = 0
 
@@ -179,14 +176,14 @@ Partial Public Class Form1
                     id_details(6) = id_details(6) + Mid(second_section, field_counter, 1)
                 End If
             Next
-            temp2 = Mid(second_section, second_section.LastIndexOf("=") + 2, 12)
-            ' For temp2 = "251219800115", this builds "20" + "2512" + "15" = "20251215", and the
+            dates = Mid(second_section, second_section.LastIndexOf("=") + 2, 12)
+            ' For dates = "251219800115", this builds "20" + "2512" + "15" = "20251215", and the
             ' next line makes it "12/15/2025".
-            id_details(7) = Trim("20" + Mid(temp2, 1, 4) + Mid(temp2, 11, 2))
+            id_details(7) = Trim("20" + Mid(dates, 1, 4) + Mid(dates, 11, 2))
             id_details(7) = Mid(id_details(7), 5, 2) + "/" + Mid(id_details(7), 7, 2) + "/" + Mid(id_details(7), 1, 4)
 
-            ' For the same temp2, this takes "19800115" and gives "01/15/1980".
-            id_details(8) = Mid(temp2, 5, 8)
+            ' For the same dates, this takes "19800115" and gives "01/15/1980".
+            id_details(8) = Mid(dates, 5, 8)
             id_details(8) = Mid(id_details(8), 5, 2) + "/" + Mid(id_details(8), 7, 2) + "/" + Mid(id_details(8), 1, 4)
             Return True
         Else
