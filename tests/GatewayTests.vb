@@ -1,4 +1,4 @@
-' Issue: the gateway (transactions, its NVP stand-in) and the merchant credentials dialog.
+' Tests of the gateway (transactions, its NVP stand-in) and the merchant credentials dialog.
 Public Class GatewayTests
     <Fact>
     Public Sub Credentials_dialog_shows_saves_and_refuses_an_empty_field()

@@ -1,4 +1,4 @@
-' Issue: the ID check and its confirm dialog.
+' Tests of the ID check and its confirm dialog.
 Public Class IdTests
     Private Shared Function SwipeId(ByVal f As Form1, ByVal id As String, ByVal insert As DialogResult) As String()
         Dim shown As String() = Nothing

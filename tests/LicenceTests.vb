@@ -1,6 +1,6 @@
 Imports Microsoft.Win32
 
-' Issue: the licence (registration) and the activation dialog; the check stays in force.
+' Tests of the licence (registration) and the activation dialog; the check stays in force.
 Public Class LicenceTests
     Private Shared ReadOnly Key As String = StringFunctions.Reverse(clsComputerInfo.GetProcessorId & clsComputerInfo.GetHDSerial)
 

@@ -1,4 +1,4 @@
-' Issue: receipt printing through the printer class, on the PDF printer standing in for the device.
+' Tests of receipt printing through the printer class, on the PDF printer standing in for the device.
 Public Class PrintTests
     <Fact>
     Public Sub Successful_charge_prints_the_receipt()

@@ -1,4 +1,4 @@
-' Issue: the records (dbase), the reports form, reset, backup and restore.
+' Tests of the records (dbase), the reports form, reset, backup and restore.
 Public Class RecordTests
     Private Shared Function Store(ByVal id As String, ByVal amount As Decimal) As Integer
         Return dbase.get_transaction(id, "1111", "12/2028", "123", "JOHNDOE", "", "1 Main St", "Town", "CA", "90001", "US", "", "", "Success", "Success", amount, Date.Now, "")

@@ -1,4 +1,4 @@
-' Issue: the Setup Software dialog (printers.cs), run with its own config file as its program does.
+' Tests of the Setup Software dialog (printers.cs), run with its own config file as its program does.
 Public Class SetupTests
     Public Shared Sub Save_settings()
         Dim f As New printers()

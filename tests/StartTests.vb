@@ -1,4 +1,4 @@
-' Issue: build, start and the main window (Form1's own jobs).
+' Tests of the start and the main window (Form1's own handlers).
 Public Class StartTests
     <Fact>
     Public Sub Start_opens_the_main_window_unregistered()
